@@ -68,6 +68,17 @@ Public Class AnalyzeTests
     End Sub
 
     <Fact>
+    Public Sub AnOlderDumpScriptIsPointedOutOnce()
+        Dim form = FormFor(Replace(DumpText, "Script Version=31", "Script Version=30"))
+        Using d As New Dialogs()
+            Press(form.cmdStart)
+            Press(form.cmdStart)
+            Assert.Equal(1, UBound(Split(d.Said, "version 30 of the configuration dump script")))
+        End Using
+        Assert.Equal(2, form.DataGridView1.Rows.Count - IIf(form.DataGridView1.AllowUserToAddRows, 1, 0))
+    End Sub
+
+    <Fact>
     Public Sub MissingPartsLeaveTheirCellsEmpty()
         Dim form = Analyzed(WithPart(WithPart(DumpText, "USERS", ""), "DOMAINPOLICY", ""))
         Dim row = form.DataGridView1.Rows(0)

@@ -8,7 +8,7 @@ Public Class FolderAndOptionsTests
         Dim form As New Windows_Analyzer.frmMain()
         form.cboCompType.SelectedIndex = 6
         form.remaining = remaining
-        form.FolderBrowserDialog1.SelectedPath = DumpFolder("b.dmp", Replace(DumpText, "=SRV01", "=SRV02"), "a.txt", DumpText, "notes.log", Replace(DumpText, "=SRV01", "=SRV03"))
+        form.FolderBrowserDialog1.SelectedPath = DumpFolder("b.txt", Replace(DumpText, "=SRV01", "=SRV02"), "a.dmp", DumpText, "notes.log", Replace(DumpText, "=SRV01", "=SRV03"))
         Using d As New Dialogs()
             Press(form.cmdFolderAnalyze)
             said = d.Said
