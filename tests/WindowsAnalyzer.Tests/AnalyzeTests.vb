@@ -25,7 +25,7 @@ Public Class AnalyzeTests
         For Each finding In {"<H1>SRV01</H1>", "Domain Controller", "10.0.0.5", "Share: IPC$", "NTFS file system", "All users have full permission on C:\boot.ini", "SeNetworkLogonRight is granted", "AuditAccountLogon: all", "Microsoft Windows Server 2003", "PLEASE NOTE", "33% of 3 enabled domain accounts", "toggle('ipcshare'"}
             Assert.Contains(finding, report)
         Next
-        Assert.Equal(1, form.DataGridView1.Rows.Count - IIf(form.DataGridView1.AllowUserToAddRows, 1, 0))
+        Assert.Equal(1, Filled(form.DataGridView1))
         Dim row = form.DataGridView1.Rows(0)
         Assert.Equal("SRV01", row.Cells(0).Value)
         Assert.Equal("2003", row.Cells(1).Value)
@@ -48,7 +48,7 @@ Public Class AnalyzeTests
             Press(form.cmdStart)
             Assert.Contains("Please select a computer type", d.Said)
         End Using
-        Assert.Equal(0, form.DataGridView1.Rows.Count - IIf(form.DataGridView1.AllowUserToAddRows, 1, 0))
+        Assert.Equal(0, Filled(form.DataGridView1))
         Assert.Equal(55555555, form.remaining)
         Assert.True(form.cboCompType.Enabled)
     End Sub
@@ -75,7 +75,7 @@ Public Class AnalyzeTests
             Press(form.cmdStart)
             Assert.Equal(1, UBound(Split(d.Said, "version 30 of the configuration dump script")))
         End Using
-        Assert.Equal(2, form.DataGridView1.Rows.Count - IIf(form.DataGridView1.AllowUserToAddRows, 1, 0))
+        Assert.Equal(2, Filled(form.DataGridView1))
     End Sub
 
     <Fact>
@@ -87,7 +87,7 @@ Public Class AnalyzeTests
         Assert.Null(row.Cells(19).Value)
         Assert.Equal("none", row.Cells(22).Value)
         Assert.Null(row.Cells(31).Value)
-        Assert.Equal(0, form.DGVadUsers.Rows.Count - IIf(form.DGVadUsers.AllowUserToAddRows, 1, 0))
+        Assert.Equal(0, Filled(form.DGVadUsers))
     End Sub
 
     <Fact>

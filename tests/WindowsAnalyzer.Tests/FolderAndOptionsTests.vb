@@ -20,7 +20,7 @@ Public Class FolderAndOptionsTests
     Public Sub FolderAnalysisTakesEachDumpInNameOrder()
         Dim said As String = ""
         Dim form = FolderRun(10, said)
-        Assert.Equal(2, form.DataGridView1.Rows.Count - IIf(form.DataGridView1.AllowUserToAddRows, 1, 0))
+        Assert.Equal(2, Filled(form.DataGridView1))
         Assert.Equal("SRV01", form.DataGridView1.Rows(0).Cells(0).Value)
         Assert.Equal("SRV02", form.DataGridView1.Rows(1).Cells(0).Value)
         Assert.Contains("<H1>SRV02</H1>", CStr(Field(form, "printstring")))
@@ -33,7 +33,7 @@ Public Class FolderAndOptionsTests
     Public Sub FolderAnalysisStopsAndLocksWhenAnalysesRunOut()
         Dim said As String = ""
         Dim form = FolderRun(1, said)
-        Assert.Equal(1, form.DataGridView1.Rows.Count - IIf(form.DataGridView1.AllowUserToAddRows, 1, 0))
+        Assert.Equal(1, Filled(form.DataGridView1))
         Assert.Contains("licensed number of analyses have been completed", said)
         Assert.Equal("License Exceeded", form.TabControl1.TabPages(3).Text)
         Assert.False(form.cmdFolderAnalyze.Enabled)

@@ -49,6 +49,11 @@ Public Module Helpers
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, New Object() {EventArgs.Empty})
     End Sub
 
+    ''' <summary>The rows of a grid, without the new row it may offer for typing.</summary>
+    Public Function Filled(ByVal grid As DataGridView) As Integer
+        Return grid.Rows.Count - IIf(grid.AllowUserToAddRows, 1, 0)
+    End Function
+
     Public Function Field(ByVal form As Form, ByVal name As String) As Object
         Return GetType(Windows_Analyzer.frmMain).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
     End Function
