@@ -25,10 +25,10 @@ Partial Public Class frmMain
         For Each dump As String In dumps
             If stoploop Or remaining < 1 Then Exit For
             txtFileName.Text = dump
-            ' The file name box and analyze() both re-enable these; they stay locked until the end.
+            ' The file name box enables cmdStart, the Stop button here; it and analyze() re-enable
+            ' cmdFolderAnalyze, which stays locked until the end.
             working = True
             cmdStart.Text = "Stop"
-            cmdStart.Enabled = True
             cmdFolderAnalyze.Enabled = False
             analyze()
         Next
