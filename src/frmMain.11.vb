@@ -197,7 +197,7 @@ Partial Public Class frmMain
 
         lblUpdate.Visible = True
         cmdUpdate.Visible = True
-        TabControl1.TabPages(0).Text = "Program Requires Update"
+        TabPage1.Text = "Program Requires Update"
         TabControl1.Hide()
         GroupBox1.Text = ""
         tmrDot.Enabled = False

@@ -132,15 +132,15 @@ Partial Public Class frmMain
                 funcPass = funcPass & "<li>All users have full permission on " & File & " :-("
                 flagpass1 = False
             End If
-            If InStr(LCase(perms), "\everyone:r") > 0 Then
+            If InStr(LCase(perms), "everyone:r") > 0 Then
                 If noRead = False Then funcPass = funcPass & "<li>Everyone can read " & File & " :-)" Else funcPass = funcPass & "<li>Everyone has access to the system utility, " & File & " :-("
                 flagpass1 = False
             End If
-            If InStr(LCase(perms), "\everyone:c") > 0 Then
+            If InStr(LCase(perms), "everyone:c") > 0 Then
                 funcPass = funcPass & "<li>" & File & " can be changed by any user :-("
                 flagpass1 = False
             End If
-            If InStr(LCase(perms), "\everyone:f") > 0 Then
+            If InStr(LCase(perms), "everyone:f") > 0 Then
                 funcPass = funcPass & "<li>All users have full permission on " & File & " :-("
                 flagpass1 = False
             End If

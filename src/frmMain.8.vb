@@ -682,19 +682,19 @@ Partial Public Class frmMain
             Application.DoEvents()
 
             string1 = regkey("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\services\lanmanserver\parameters", contents)
-            If InStr(1, string1, """AutoShareServer""=dword:00000001", vbBinaryCompare) > 1 Then
+            If InStr(1, string1, """AutoShareServer""=dword:00000001", vbBinaryCompare) > 0 Then
                 checklistresults(1, 1) &= "<li>Automatic ""administrative"" shares are not disabled :-("
                 tests(93) = 2
             End If
-            If InStr(1, string1, """AutoShareServer""=dword:00000001", vbBinaryCompare) > 0 Then
+            If InStr(1, string1, """AutoShareServer""=dword:00000000", vbBinaryCompare) > 0 Then
                 checklistresults(1, 1) &= "<li>Automatic ""administrative"" shares are disabled :-)"
                 tests(93) = 1
             End If
-            If InStr(1, string1, """AutoShareWks""=dword:00000001", vbBinaryCompare) > 1 Then
+            If InStr(1, string1, """AutoShareWks""=dword:00000001", vbBinaryCompare) > 0 Then
                 checklistresults(1, 1) &= "<li>Automatic ""administrative"" shares are not disabled :-("
                 tests(93) = 2
             End If
-            If InStr(1, string1, """AutoShareWks""=dword:00000001", vbBinaryCompare) > 0 Then
+            If InStr(1, string1, """AutoShareWks""=dword:00000000", vbBinaryCompare) > 0 Then
                 checklistresults(1, 1) &= "<li>Automatic ""administrative"" shares are disabled :-)"
                 tests(93) = 1
             End If

@@ -19,6 +19,20 @@ Public Class AnalyzeTests
     End Sub
 
     <Fact>
+    Public Sub StartWithTheLicensedAnalysesUsedUpEndsOnTheLockedScreen()
+        Dim form As New Windows_Analyzer.frmMain()
+        form.WriteToRegistry(RegistryHive.LocalMachine, "SOFTWARE\BrireTor\WindowsAnalyzer", "Remaining", 0)
+        Using New Dialogs()
+            form.Show()
+            Application.DoEvents()
+        End Using
+        Assert.False(form.cmdStart.Visible)
+        Assert.StartsWith("You have exceeded your number of licensed scans", form.lblUpdate.Text)
+        Assert.Equal("Program Requires Update", form.lblStatus.Text)
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub AnalyzeOneDumpGivesReportSummaryRowAndUsers()
         Dim form = Analyzed(DumpText)
         Dim report As String = Field(form, "printstring")
