@@ -3,14 +3,20 @@ Imports Microsoft.Win32
 'Issue 2: the start, and the analysis of one dump through cmdStart
 Public Class AnalyzeTests
 
-    <Fact>
-    Public Sub StartEndsOnTheUpdateScreenOnceTheKillDateHasPassed()
+    ''' <summary>A form shown through its own Load, with Remaining stored in the registry first.</summary>
+    Private Function Started(ByVal remaining As Integer) As Windows_Analyzer.frmMain
         Dim form As New Windows_Analyzer.frmMain()
-        form.WriteToRegistry(RegistryHive.LocalMachine, "SOFTWARE\BrireTor\WindowsAnalyzer", "Remaining", 50)
+        form.WriteToRegistry(RegistryHive.LocalMachine, "SOFTWARE\BrireTor\WindowsAnalyzer", "Remaining", remaining)
         Using New Dialogs()
             form.Show()
             Application.DoEvents()
         End Using
+        Return form
+    End Function
+
+    <Fact>
+    Public Sub StartEndsOnTheUpdateScreenOnceTheKillDateHasPassed()
+        Dim form = Started(50)
         Assert.Equal("Program Requires Update", form.TabControl1.TabPages(0).Text)
         Assert.Equal("Program Requires Update", form.lblStatus.Text)
         Assert.Equal("Browse && Analyze 50 dumps in folder", form.cmdFolderAnalyze.Text)
@@ -20,12 +26,7 @@ Public Class AnalyzeTests
 
     <Fact>
     Public Sub StartWithTheLicensedAnalysesUsedUpEndsOnTheLockedScreen()
-        Dim form As New Windows_Analyzer.frmMain()
-        form.WriteToRegistry(RegistryHive.LocalMachine, "SOFTWARE\BrireTor\WindowsAnalyzer", "Remaining", 0)
-        Using New Dialogs()
-            form.Show()
-            Application.DoEvents()
-        End Using
+        Dim form = Started(0)
         Assert.False(form.cmdStart.Visible)
         Assert.StartsWith("You have exceeded your number of licensed scans", form.lblUpdate.Text)
         Assert.Equal("Program Requires Update", form.lblStatus.Text)
