@@ -249,10 +249,11 @@ Partial Public Class frmMain
             End If
 
             sk1.SetValue(ValueName, Value)
+            sk1.Close()
             Return True
 
         Catch ex As Exception
-            WriteToRegistry = False
+            Return False
         End Try
         Return True
     End Function
@@ -273,6 +274,7 @@ Partial Public Class frmMain
             sk = hivekey.OpenSubKey(Key)
             If sk IsNot Nothing Then
                 ReadRegValue = sk.GetValue(ValueName)
+                sk.Close()
             End If
         Catch ex As Exception
             ErrInfo = ex.Message

@@ -40,7 +40,7 @@ Partial Public Class frmMain
             ' Each value is cut out between its start and end markers. The end marker must be
             ' present and after the start, or Substring gets a negative length and throws.
             If InStr(WebBrowser2.DocumentText, "<!--start patches") > 0 Then
-                updates = (Trim(WebBrowser2.DocumentText.Substring(InStr(WebBrowser2.DocumentText, "<!--start patches") + Len("<!--start patches"), InStr(WebBrowser2.DocumentText, "end patches-->") - (InStr(WebBrowser2.DocumentText, "<!--start patches") + Len("<!--start patches   ")))))
+                updates = (Trim(WebBrowser2.DocumentText.Substring(InStr(WebBrowser2.DocumentText, "<!--start patches") + Len("<!--start patches") - 1, InStr(WebBrowser2.DocumentText, "end patches-->") - (InStr(WebBrowser2.DocumentText, "<!--start patches") + Len("<!--start patches")))))
             End If
             If InStr(WebBrowser2.DocumentText, "<!--new license") > 0 Then
                 ' InStr is 1-based and Substring is 0-based. If "<!--new license" (15 chars) is at

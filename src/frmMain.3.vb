@@ -41,10 +41,10 @@ Partial Public Class frmMain
 			' IE must match exactly, unlike the service packs, which are upper bounds.
 			If IEnum = IE Or IE = -1 Then
 				' Check if the patch is installed
-				If (OS = "2003" And OSSP <= W2K3) Or (OS = "2000" And OSSP <= W2K) Or (OS = "XP" And OSSP <= XP) Or (OS = "NT 4.0" And OSSP <= NT) Then
+				If (OS = "2003" And OSSP <= W2K3) Or (OS = "2000" And OSSP <= W2K) Or (OS = "XP" And OSSP <= XP) Or (OS = "NT 4.0" And OSSP <= NT) Or (OS = "Vista" And OSSP <= Vista) Then
 					' Any one of four traces counts as installed: a "KB" or "Q" entry in sysInfo,
 					' or an uninstall folder or ".log" file for the KB number in sysRoot.
-					If InStr(1, sysInfo, "KB" & KB, CompareMethod.Text) > 1 Or InStr(1, sysInfo, "Q" & KB, CompareMethod.Text) > 1 Or InStr(1, sysRoot, "$NtUninstallKB" & KB & "$", CompareMethod.Text) > 1 Or InStr(1, sysRoot, "\KB" & KB & ".log", CompareMethod.Text) > 1 Then
+					If InStr(1, sysInfo, "KB" & KB, CompareMethod.Text) > 0 Or InStr(1, sysInfo, "Q" & KB, CompareMethod.Text) > 0 Or InStr(1, sysRoot, "$NtUninstallKB" & KB & "$", CompareMethod.Text) > 0 Or InStr(1, sysRoot, "\KB" & KB & ".log", CompareMethod.Text) > 0 Then
 						positive = positive & "<TR><TD valign=top><i><a href=""http://www.microsoft.com/technet/security/bulletin/MS" & MS & ".mspx"" target=""_blank"">" & Desc & " (" & KB & "): MS" & MS & "</a></i></td><td valign=top><i>"
 						' IE is shown only when above 0, but service packs are shown from 0 up,
 						' because SP0 is valid and is later shown as "Gold".

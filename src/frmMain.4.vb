@@ -18,11 +18,11 @@ Partial Public Class frmMain
         msINWritteninstalled = ""
 
         ' Each test sees the value an earlier test may have written. The short values written here
-        ' ("2000", "XP", "2003", "98", "NT 4.0") contain none of the later patterns, so the first
-        ' pattern in this order that the original text contains decides the result. For example,
-        ' text holding both "2003" and "XP" ends as "2003". These are substring tests, so any text
-        ' containing those characters counts. Text that matches none of them is left unchanged,
-        ' which is why the Vista checks need OS to equal "Vista" exactly on entry.
+        ' ("2000", "XP", "2003", "98", "NT 4.0", "Vista") contain none of the later patterns, so the
+        ' first pattern in this order that the original text contains decides the result. For
+        ' example, text holding both "2003" and "XP" ends as "2003". These are substring tests, so
+        ' any text containing those characters counts. Text that matches none of them is left
+        ' unchanged.
         If InStr(OS, "2000") > 0 Then OS = "2000"
         If InStr(OS, "2002") > 0 Then OS = "XP"
         If InStr(OS, "2003") > 0 Then OS = "2003"
@@ -33,6 +33,7 @@ Partial Public Class frmMain
         If InStr(OS, "98") > 0 Then OS = "98"
 
         If InStr(OS, "NT 4.0") > 0 Then OS = "NT 4.0"
+        If InStr(OS, "Vista") > 0 Then OS = "Vista"
         ' Zero is the result when nothing matches. An unread service pack therefore counts as none
         ' and passes every "SPii <= n" and "SPii < 1" bound below. IIe and IISi left at 0 fail the
         ' IE 6 and IIS 5-or-6 tests.

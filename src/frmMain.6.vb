@@ -139,8 +139,8 @@ Partial Public Class frmMain
 			logentry = Split(Trim(statline), " ")
 			If UBound(logentry) = 3 Then
 				If InStr(1, logentry(1), ":") > 0 Then
-					' The port is everything after the first colon.
-					foo = Mid(logentry(1), InStr(1, logentry(1), ":") + 1)
+					' The port is everything after the last colon.
+					foo = Mid(logentry(1), InStrRev(logentry(1), ":") + 1)
 					Select Case LCase(logentry(0))
 						Case "tcp"
 							bar = translatePort(foo & ".0")
@@ -167,7 +167,7 @@ Partial Public Class frmMain
 			Dim contentF As String = contents
 			foo = Mid(contentF, InStr(1, LCase(contents), liner))
 			startpointer = InStr(1, LCase(contents), liner)
-			foo = foo.Substring(0, InStr(foo, Chr(13) & Chr(10)))
+			foo = Mid(foo, 1, InStr(foo & Chr(13) & Chr(10), Chr(13) & Chr(10)))
 			foo = Mid(foo, InStr(foo, ":") + 1)
 			'this takes care of ipconfig /all... gawd...
 			If InStr(startpointer + 1, LCase(contents), liner) > 0 Then
@@ -187,7 +187,7 @@ Partial Public Class frmMain
 			Dim contentF As String = contents
 			foo = Mid(contentF, InStr(laststart, LCase(contents), liner))
 			laststart = InStr(laststart, LCase(contents), liner)
-			foo = foo.Substring(0, InStr(foo, Chr(13) & Chr(10)))
+			foo = Mid(foo, 1, InStr(foo & Chr(13) & Chr(10), Chr(13) & Chr(10)))
 			foo = Mid(foo, InStr(foo, ":") + 1)
 			'this takes care of ipconfig /all... gawd...
 			If InStr(laststart + 1, LCase(contents), liner) > 0 Then

@@ -55,7 +55,7 @@ Partial Public Class frmMain
                 If InStr(1, LCase(contents), vbCrLf & "[" & LCase(key) & "\{" & lastkey & "}]" & vbCrLf) > 0 Then
                     ' The search resumes after the previous subkey's header line, so the next
                     ' "{...}" subkey is found.
-                    spot = InStr(1, LCase(contents), vbCrLf & "[" & LCase(key) & "\{" & lastkey & "}]" & vbCrLf) + Len(vbCrLf & "[" & LCase(key) & "\{" & lastkey & "}]" & vbCrLf) + 2
+                    spot = InStr(1, LCase(contents), vbCrLf & "[" & LCase(key) & "\{" & lastkey & "}]" & vbCrLf) + Len(vbCrLf & "[" & LCase(key) & "\{" & lastkey & "}]" & vbCrLf)
                     spot = InStr(spot, LCase(contents), vbCrLf & "[" & LCase(key) & "\{")
                     If spot < 1 Then Return ""
                 Else
@@ -104,7 +104,7 @@ Partial Public Class frmMain
                 x = 1
                 ' Continuation lines end in a backslash. At most 99 are joined.
                 While x < 100 And output.Substring(Len(output) - 2) = "\" & vbCr
-                    i = Mid(tvalues, InStr(1, tvalues, vbCrLf) + Len(output))
+                    i = Mid(tvalues, x + 1 + Len(output))
                     output = output & i.Substring(0, InStr(1, i, vbCrLf))
                     x = x + 1
                 End While

@@ -32,7 +32,7 @@ Partial Public Class frmMain
 
                 '  Currently logged in user name shown at logon page
 
-                If (tests(57) <> 1) And InStr(1, LCase(string1), """dontdisplaylastusername""=dword:00000000", vbBinaryCompare) > 0 Then
+                If (tests(57) <> 1) And InStr(1, LCase(string1), """dontdisplaylastusername""=dword:00000001", vbBinaryCompare) > 0 Then
                     checklistresults(2, 5) &= "<li>Last username used successfully is not displayed.  This significantly increases effort for brute force and social engineering attacks. :-)"
                     tests(57) = 1
                 End If
@@ -662,12 +662,12 @@ Partial Public Class frmMain
             string1 = regkey("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion\Setup\RecoveryConsole", contents)
             If string1 <> "" Then
                 If InStr(1, LCase(string1), """securitylevel""=dword:00000000", vbBinaryCompare) > 0 Then
-                    checklistresults(2, 5) &= "<li>Automatic administrative logon is allowed on the recovery console"
-                    tests(92) = 2
+                    checklistresults(2, 5) &= "<li>Automatic administrative logon is not allowed on the recovery console"
+                    tests(92) = 1
                 End If
                 If InStr(1, LCase(string1), """securitylevel""=dword:00000001", vbBinaryCompare) > 0 Then
                     checklistresults(2, 5) &= "<li>Automatic administrative logon is allowed on the recovery console"
-                    tests(92) = 1
+                    tests(92) = 2
                 End If
             End If
             lblStatus.Text = "Processing Registry: Secure Pipe Servers"

@@ -53,7 +53,7 @@ Partial Public Class frmMain
             ' row, falls to Case Else and returns Nothing.
             Select Case LCase(statspot(0))
                 Case "tcp"
-                    Select Case Mid(statspot(1), InStr(1, statspot(1), ":") + 1)
+                    Select Case Mid(statspot(1), InStrRev(statspot(1), ":") + 1)
                         Case "54320"
                             tempvar = "Back Orifice 2000"
                         Case "54321"
@@ -96,7 +96,7 @@ Partial Public Class frmMain
                             tempvar = "VNC (also has legitimate uses)"
                     End Select
                 Case "udp"
-                    Select Case Mid(statspot(1), InStr(1, statspot(1), ":") + 1)
+                    Select Case Mid(statspot(1), InStrRev(statspot(1), ":") + 1)
                         Case "31337"
                             tempvar = "Back Orifice"
                         Case "54320"
@@ -118,7 +118,7 @@ Partial Public Class frmMain
             End Select
         End If
         ' Unmatched lines return Nothing, which concatenates as an empty string in analyzePorts.
-        malware = tempvar
+        If tempvar <> "" Then malware = "<li>" & tempvar
     End Function
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
@@ -204,6 +204,9 @@ Partial Public Class frmMain
 
         ComputerDriveSearcherTemp1.Dispose()
         ComputerDriveSearcherTemp1 = Nothing
+        OSdriveTemp1.Dispose()
+        s85.Dispose()
+        openings.Dispose()
         ComputerScopeTemp1.Dispose()
         ComputerScopeTemp1 = Nothing
 

@@ -45,7 +45,7 @@ Namespace System.Management
     End Class
 
     Public Class ManagementObjectCollection
-        Implements IEnumerable
+        Implements IEnumerable, IDisposable
 
         Private ReadOnly objects As New List(Of ManagementObject)
 
@@ -56,6 +56,10 @@ Namespace System.Management
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return objects.GetEnumerator()
         End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            objects.Clear()
+        End Sub
     End Class
 
     Public Class ManagementObjectSearcher
