@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 
-'This part: the analysis of one dump file, from its parts to the report, summary and users
+'The analysis of one dump file, from its parts to the report, summary and users
 Partial Public Class frmMain
     Inherits Form
 

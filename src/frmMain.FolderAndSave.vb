@@ -1,4 +1,4 @@
-'This part: analysis of every dump in a folder, and saving the report
+'Analysis of every dump in a folder, and saving the report
 Partial Public Class frmMain
     Inherits Form
 

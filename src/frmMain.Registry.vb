@@ -4,7 +4,7 @@ Imports System.Management
 Imports Microsoft.Win32
 Imports System.Runtime.InteropServices
 
-'This part: Randomized helper functions, that don't seem to fit elsewhere
+'Randomized helper functions, that don't seem to fit elsewhere
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 

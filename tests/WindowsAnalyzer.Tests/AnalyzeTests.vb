@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 
-'Issue 2: the start, and the analysis of one dump through cmdStart
+'The start, and the analysis of one dump through cmdStart
 Public Class AnalyzeTests
 
     ''' <summary>A form shown through its own Load, with Remaining stored in the registry first.</summary>

@@ -1,4 +1,4 @@
-'Issues 7 and 11: the checks of the registry, permissions and patches, through cmdStart
+'The checks of the registry, permissions and patches, through cmdStart
 Public Class CheckTests
 
     Private Function ReportWith(ByVal registryKey As String, Optional ByVal autoexec As String = "C:\autoexec.bat BUILTIN\Users:C") As String

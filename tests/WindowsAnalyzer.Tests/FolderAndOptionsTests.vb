@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Microsoft.Win32
 
-'Issue 3: folder analysis, Save, Browse, and the Options tab
+'Folder analysis, Save, Browse, and the Options tab
 Public Class FolderAndOptionsTests
 
     Private Function FolderRun(ByVal remaining As Integer, ByRef said As String) As Windows_Analyzer.frmMain
