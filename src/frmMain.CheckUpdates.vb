@@ -9,13 +9,13 @@ Partial Public Class frmMain
         ' for every record. IIe, IISi and SPii are Object, so every comparison on them below is
         ' late-bound; each holds an Integer of 0 or more.
         Dim IIe, IISi As Object
-        Dim msWritten, msINWritteninstalled As String
+        Dim msInstalled, msNotInstalled As String
         Dim SPii As Object
         ' This opens the table and writes its header row. Everything appended after this point
         ' must be table-row markup, because the table is closed only at the end.
         Dim patchinfo As Object = "<BR><BR><B>PLEASE NOTE:<BR>The following list of installed patches is intended only to provide a sense of when patches were last installed.  Some of the listed patches may not be applicable for the computer being tested.<BR></b><table border=1 cellspacing=0><TR><TD><B>Patch</b></td><td><B>Windows Version(s)</b></td><td><B>Release Date</b></td><td><B>Patched Date</b></td></tr>"
-        msWritten = ""
-        msINWritteninstalled = ""
+        msInstalled = ""
+        msNotInstalled = ""
 
         ' Each test sees the value an earlier test may have written. The short values written here
         ' ("2000", "XP", "2003", "98", "NT 4.0", "Vista") contain none of the later patterns, so the
@@ -90,23 +90,24 @@ Partial Public Class frmMain
         If IE = "" Then IE = "0"
 
 
-        ' Each line of updates is one record with tab-separated fields. upar and upar2 are not
-        ' declared in this function, so their contents remain after it returns.
-        upar = Split(updates, vbCrLf)
+        ' Each line of updates is one record with tab-separated fields. updateLines and
+        ' updateFields are not declared in this function, so their contents remain after it
+        ' returns.
+        updateLines = Split(updates, vbCrLf)
         Dim counter As Integer
 
         ' A line with fewer than 11 tab-separated fields ends the whole loop, not just that line.
         ' Records after a blank or short line are never tested. A trailing vbCrLf gives a final
         ' empty element, which stops the loop after the last record. An empty updates gives a
         ' single empty element, so UpdateTest is never called.
-        For counter = 0 To UBound(upar)
-            upar2 = Split(upar(counter), vbTab)
+        For counter = 0 To UBound(updateLines)
+            updateFields = Split(updateLines(counter), vbTab)
 
-            If UBound(upar2) >= 10 Then
+            If UBound(updateFields) >= 10 Then
                 ' Fields 0 to 3 come before the two result strings, and fields 4 to 10 come after
                 ' the derived OS, SPii, IIe and IISi. This argument order must match the parameter
                 ' list of UpdateTest. Fields past index 10 are ignored.
-                Call UpdateTest(SysInfo, SysRoot, upar2(0), upar2(1), upar2(2), upar2(3), msWritten, msINWritteninstalled, OS, SPii, IIe, IISi, upar2(4), upar2(5), upar2(6), upar2(7), upar2(8), upar2(9), upar2(10))
+                Call UpdateTest(SysInfo, SysRoot, updateFields(0), updateFields(1), updateFields(2), updateFields(3), msInstalled, msNotInstalled, OS, SPii, IIe, IISi, updateFields(4), updateFields(5), updateFields(6), updateFields(7), updateFields(8), updateFields(9), updateFields(10))
             Else
                 Exit For
             End If
@@ -114,11 +115,11 @@ Partial Public Class frmMain
 
 
         ' Only the text the two strings hold after the loop reaches the table.
-        ' msINWritteninstalled is always added. msWritten is added only when chkShowInstalledUps
+        ' msNotInstalled is always added. msInstalled is added only when chkShowInstalledUps
         ' is checked.
-        patchinfo = patchinfo & msINWritteninstalled
+        patchinfo = patchinfo & msNotInstalled
 
-        If chkShowInstalledUps.Checked Then patchinfo = patchinfo & msWritten
+        If chkShowInstalledUps.Checked Then patchinfo = patchinfo & msInstalled
 
 
 #Region " Hotfixes "

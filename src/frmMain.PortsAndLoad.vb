@@ -44,81 +44,81 @@ Partial Public Class frmMain
         j = Nothing
     End Sub
     Public Function malware(ByVal statline As Object)
-        Dim tempvar As Object
+        Dim program As Object
 
-        Dim statspot() As Object = Split(Trim(statline), " ")
+        Dim logentry() As Object = Split(Trim(statline), " ")
         ' Lines with fewer than three fields, such as blank lines, return Nothing.
-        If UBound(statspot) >= 2 Then
+        If UBound(logentry) >= 2 Then
             ' Lower-casing lets "TCP" and "UDP" match; any other first field, such as a header
             ' row, falls to Case Else and returns Nothing.
-            Select Case LCase(statspot(0))
+            Select Case LCase(logentry(0))
                 Case "tcp"
-                    Select Case Mid(statspot(1), InStrRev(statspot(1), ":") + 1)
+                    Select Case Mid(logentry(1), InStrRev(logentry(1), ":") + 1)
                         Case "54320"
-                            tempvar = "Back Orifice 2000"
+                            program = "Back Orifice 2000"
                         Case "54321"
-                            tempvar = "Back Orifice 2000"
+                            program = "Back Orifice 2000"
                         Case "6666"
-                            tempvar = "Beast"
+                            program = "Beast"
                         Case "1494"
-                            tempvar = "Citrix ICA (also has legitimate uses)"
+                            program = "Citrix ICA (also has legitimate uses)"
                         Case "23476"
-                            tempvar = "Donald Dick"
+                            program = "Donald Dick"
                         Case "23477"
-                            tempvar = "Donald Dick"
+                            program = "Donald Dick"
                         Case "40421"
-                            tempvar = "Masters Paradise"
+                            program = "Masters Paradise"
                         Case "40422"
-                            tempvar = "Masters Paradise"
+                            program = "Masters Paradise"
                         Case "40426"
-                            tempvar = "Masters Paradise"
+                            program = "Masters Paradise"
                         Case "49608"
-                            tempvar = "Netmeeting Remote Desktop Control (also has legitimate uses)"
+                            program = "Netmeeting Remote Desktop Control (also has legitimate uses)"
                         Case "12345"
-                            tempvar = "Netbus (may be an old version of Trend Micro's Officescan, which is legitimate)"
+                            program = "Netbus (may be an old version of Trend Micro's Officescan, which is legitimate)"
                         Case "5631"
-                            tempvar = "pcAnywhere (also has legitimate uses)"
+                            program = "pcAnywhere (also has legitimate uses)"
                         Case "5632"
-                            tempvar = "pcAnywhere (also has legitimate uses)"
+                            program = "pcAnywhere (also has legitimate uses)"
                         Case "65301"
-                            tempvar = "pcAnywhere (also has legitimate uses)"
+                            program = "pcAnywhere (also has legitimate uses)"
                         Case "43188"
-                            tempvar = "Reachout (also has legitimate uses)"
+                            program = "Reachout (also has legitimate uses)"
                         Case "2000"
-                            tempvar = "Remotely Anywhere (also has legitimate uses)"
+                            program = "Remotely Anywhere (also has legitimate uses)"
                         Case "2001"
-                            tempvar = "Remotely Anywhere (also has legitimate uses)"
+                            program = "Remotely Anywhere (also has legitimate uses)"
                         Case "401"
-                            tempvar = "Timbuktu (also has legitimate uses)"
+                            program = "Timbuktu (also has legitimate uses)"
                         Case "5800"
-                            tempvar = "VNC (also has legitimate uses)"
+                            program = "VNC (also has legitimate uses)"
                         Case "5801"
-                            tempvar = "VNC (also has legitimate uses)"
+                            program = "VNC (also has legitimate uses)"
                     End Select
                 Case "udp"
-                    Select Case Mid(statspot(1), InStrRev(statspot(1), ":") + 1)
+                    Select Case Mid(logentry(1), InStrRev(logentry(1), ":") + 1)
                         Case "31337"
-                            tempvar = "Back Orifice"
+                            program = "Back Orifice"
                         Case "54320"
-                            tempvar = "Back Orifice 2000"
+                            program = "Back Orifice 2000"
                         Case "54321"
-                            tempvar = "Back Orifice 2000"
+                            program = "Back Orifice 2000"
                         Case "1494"
-                            tempvar = "Citrix ICA (also has legitimate uses)"
+                            program = "Citrix ICA (also has legitimate uses)"
                         Case "49608"
-                            tempvar = "Netmeeting Remote Desktop Control (also has legitimate uses)"
+                            program = "Netmeeting Remote Desktop Control (also has legitimate uses)"
                         Case "401"
-                            tempvar = "Timbuktu (also has legitimate uses)"
+                            program = "Timbuktu (also has legitimate uses)"
                         Case "5800"
-                            tempvar = "VNC (also has legitimate uses)"
+                            program = "VNC (also has legitimate uses)"
                         Case "5801"
-                            tempvar = "VNC (also has legitimate uses)"
+                            program = "VNC (also has legitimate uses)"
                     End Select
                 Case Else
             End Select
         End If
         ' Unmatched lines return Nothing, which concatenates as an empty string in analyzePorts.
-        If tempvar <> "" Then malware = "<li>" & tempvar
+        If program <> "" Then malware = "<li>" & program
     End Function
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork

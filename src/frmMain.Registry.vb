@@ -83,7 +83,7 @@ Partial Public Class frmMain
 
     Public Function RegValue(ByVal [key] As Object, ByVal [temp] As Object) As Object
         ' Spot is Short, so a match past position 32767 overflows and goes to the Catch.
-        Dim spot As Short, tvalues As String, i As String, crapo As Object = ""
+        Dim spot As Short, tvalues As String, i As String, lastToken As Object = ""
 
         Dim output As String, ipspot As Short, x As Short, j As Object()
         Try
@@ -142,10 +142,10 @@ Partial Public Class frmMain
                                 ' Two "00" tokens in a row mark the end of one string in the list.
                                 ' For example, "41,00,00,00,42,00" gives "A<BR><BR>B", which the
                                 ' loop below collapses to "A<BR>B".
-                                If crapo = "00" And Trim(j(ipspot)) = "00" Then tvalues = tvalues & "<BR>"
+                                If lastToken = "00" And Trim(j(ipspot)) = "00" Then tvalues = tvalues & "<BR>"
 
                             End If
-                            crapo = Trim(j(ipspot))
+                            lastToken = Trim(j(ipspot))
                         Next
                         While InStr(1, tvalues, "<BR><BR>") <> 0
                             tvalues = Replace(tvalues, "<BR><BR>", "<BR>")

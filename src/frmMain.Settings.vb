@@ -121,59 +121,59 @@ Partial Public Class frmMain
         Try
             Dim reader = My.Computer.FileSystem.OpenTextFileReader(Application.LocalUserAppDataPath & "\WinAnalyzer.ini")
 
-            Dim domain As String
-            domain = reader.ReadToEnd
-            If InStr(1, domain, "Lockout Duration=") > 1 Then
-                Dim x As Integer = InStr(1, domain, "Lockout Duration=") + "Lockout Duration=".Length
-                If InStr(x, domain, ".") > 1 Then
-                    Dim y As Integer = InStr(x, domain, ".")
-                    If IsNumeric(domain.Substring(x - 1, y - x)) Then
-                        If domain.Substring(x - 1, y - x) >= Convert.ToDouble(polDuration.Minimum) And domain.Substring(x - 1, y - x) <= Convert.ToDouble(polDuration.Maximum) Then polDuration.Value = domain.Substring(x - 1, y - x)
+            Dim settings As String
+            settings = reader.ReadToEnd
+            If InStr(1, settings, "Lockout Duration=") > 1 Then
+                Dim x As Integer = InStr(1, settings, "Lockout Duration=") + "Lockout Duration=".Length
+                If InStr(x, settings, ".") > 1 Then
+                    Dim y As Integer = InStr(x, settings, ".")
+                    If IsNumeric(settings.Substring(x - 1, y - x)) Then
+                        If settings.Substring(x - 1, y - x) >= Convert.ToDouble(polDuration.Minimum) And settings.Substring(x - 1, y - x) <= Convert.ToDouble(polDuration.Maximum) Then polDuration.Value = settings.Substring(x - 1, y - x)
                     End If
                 End If
             End If
-            If InStr(1, domain, "Lockout Threshold=") > 1 Then
-                Dim x As Integer = InStr(1, domain, "Lockout Threshold=") + "Lockout Threshold=".Length
-                If InStr(x, domain, ".") > 1 Then
-                    Dim y As Integer = InStr(x, domain, ".")
-                    If IsNumeric(domain.Substring(x - 1, y - x)) Then
-                        If domain.Substring(x - 1, y - x) >= Convert.ToDouble(polThreshold.Minimum) And domain.Substring(x - 1, y - x) <= Convert.ToDouble(polThreshold.Maximum) Then polThreshold.Value = domain.Substring(x - 1, y - x)
+            If InStr(1, settings, "Lockout Threshold=") > 1 Then
+                Dim x As Integer = InStr(1, settings, "Lockout Threshold=") + "Lockout Threshold=".Length
+                If InStr(x, settings, ".") > 1 Then
+                    Dim y As Integer = InStr(x, settings, ".")
+                    If IsNumeric(settings.Substring(x - 1, y - x)) Then
+                        If settings.Substring(x - 1, y - x) >= Convert.ToDouble(polThreshold.Minimum) And settings.Substring(x - 1, y - x) <= Convert.ToDouble(polThreshold.Maximum) Then polThreshold.Value = settings.Substring(x - 1, y - x)
                     End If
                 End If
             End If
-            If InStr(1, domain, "Password History=") > 1 Then
-                Dim x As Integer = InStr(1, domain, "Password History=") + "Password History=".Length
-                If InStr(x, domain, ".") > 1 Then
-                    Dim y As Integer = InStr(x, domain, ".")
-                    If IsNumeric(domain.Substring(x - 1, y - x)) Then
-                        If domain.Substring(x - 1, y - x) >= Convert.ToDouble(polHist.Minimum) And domain.Substring(x - 1, y - x) <= Convert.ToDouble(polHist.Maximum) Then polHist.Value = domain.Substring(x - 1, y - x)
+            If InStr(1, settings, "Password History=") > 1 Then
+                Dim x As Integer = InStr(1, settings, "Password History=") + "Password History=".Length
+                If InStr(x, settings, ".") > 1 Then
+                    Dim y As Integer = InStr(x, settings, ".")
+                    If IsNumeric(settings.Substring(x - 1, y - x)) Then
+                        If settings.Substring(x - 1, y - x) >= Convert.ToDouble(polHist.Minimum) And settings.Substring(x - 1, y - x) <= Convert.ToDouble(polHist.Maximum) Then polHist.Value = settings.Substring(x - 1, y - x)
                     End If
                 End If
             End If
-            If InStr(1, domain, "Max Password Age=") > 1 Then
-                Dim x As Integer = InStr(1, domain, "Max Password Age=") + "Max Password Age=".Length
-                If InStr(x, domain, ".") > 1 Then
-                    Dim y As Integer = InStr(x, domain, ".")
-                    If IsNumeric(domain.Substring(x - 1, y - x)) Then
-                        If domain.Substring(x - 1, y - x) >= Convert.ToDouble(polMaxAge.Minimum) And domain.Substring(x - 1, y - x) <= Convert.ToDouble(polMaxAge.Maximum) Then polMaxAge.Value = domain.Substring(x - 1, y - x)
+            If InStr(1, settings, "Max Password Age=") > 1 Then
+                Dim x As Integer = InStr(1, settings, "Max Password Age=") + "Max Password Age=".Length
+                If InStr(x, settings, ".") > 1 Then
+                    Dim y As Integer = InStr(x, settings, ".")
+                    If IsNumeric(settings.Substring(x - 1, y - x)) Then
+                        If settings.Substring(x - 1, y - x) >= Convert.ToDouble(polMaxAge.Minimum) And settings.Substring(x - 1, y - x) <= Convert.ToDouble(polMaxAge.Maximum) Then polMaxAge.Value = settings.Substring(x - 1, y - x)
                     End If
                 End If
             End If
-            If InStr(1, domain, "Min Password Age=") > 1 Then
-                Dim x As Integer = InStr(1, domain, "Min Password Age=") + "Min Password Age=".Length
-                If InStr(x, domain, ".") > 1 Then
-                    Dim y As Integer = InStr(x, domain, ".")
-                    If IsNumeric(domain.Substring(x - 1, y - x)) Then
-                        If domain.Substring(x - 1, y - x) >= Convert.ToDouble(polMinAge.Minimum) And domain.Substring(x - 1, y - x) <= Convert.ToDouble(polMinAge.Maximum) Then polMinAge.Value = domain.Substring(x - 1, y - x)
+            If InStr(1, settings, "Min Password Age=") > 1 Then
+                Dim x As Integer = InStr(1, settings, "Min Password Age=") + "Min Password Age=".Length
+                If InStr(x, settings, ".") > 1 Then
+                    Dim y As Integer = InStr(x, settings, ".")
+                    If IsNumeric(settings.Substring(x - 1, y - x)) Then
+                        If settings.Substring(x - 1, y - x) >= Convert.ToDouble(polMinAge.Minimum) And settings.Substring(x - 1, y - x) <= Convert.ToDouble(polMinAge.Maximum) Then polMinAge.Value = settings.Substring(x - 1, y - x)
                     End If
                 End If
             End If
-            If InStr(1, domain, "Min Password Length=") > 1 Then
-                Dim x As Integer = InStr(1, domain, "Min Password Length=") + "Min Password Length=".Length
-                If InStr(x, domain, ".") > 1 Then
-                    Dim y As Integer = InStr(x, domain, ".")
-                    If IsNumeric(domain.Substring(x - 1, y - x)) Then
-                        If domain.Substring(x - 1, y - x) >= Convert.ToDouble(polMinLen.Minimum) And domain.Substring(x - 1, y - x) <= Convert.ToDouble(polMinLen.Maximum) Then polMinLen.Value = domain.Substring(x - 1, y - x)
+            If InStr(1, settings, "Min Password Length=") > 1 Then
+                Dim x As Integer = InStr(1, settings, "Min Password Length=") + "Min Password Length=".Length
+                If InStr(x, settings, ".") > 1 Then
+                    Dim y As Integer = InStr(x, settings, ".")
+                    If IsNumeric(settings.Substring(x - 1, y - x)) Then
+                        If settings.Substring(x - 1, y - x) >= Convert.ToDouble(polMinLen.Minimum) And settings.Substring(x - 1, y - x) <= Convert.ToDouble(polMinLen.Maximum) Then polMinLen.Value = settings.Substring(x - 1, y - x)
                     End If
                 End If
             End If
@@ -200,9 +200,7 @@ Partial Public Class frmMain
                             Exit Function
                         End If
 
-                        Dim formateddate As Date
-                        formateddate = Date.FromFileTime(datestring)
-                        fixdate = formateddate.ToString("s")
+                        fixdate = Date.FromFileTime(datestring).ToString("s")
 
 
                         Exit Function

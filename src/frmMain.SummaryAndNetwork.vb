@@ -131,8 +131,8 @@ Partial Public Class frmMain
 	End Sub
 
 	Function porter(ByVal statline) As Object
-		Dim foo As String
-		Dim bar As Object = ""
+		Dim port As String
+		Dim service As Object = ""
 		porter = ""
 		If statline <> "" Then
 			Dim logentry() As Object
@@ -140,20 +140,20 @@ Partial Public Class frmMain
 			If UBound(logentry) = 3 Then
 				If InStr(1, logentry(1), ":") > 0 Then
 					' The port is everything after the last colon.
-					foo = Mid(logentry(1), InStrRev(logentry(1), ":") + 1)
+					port = Mid(logentry(1), InStrRev(logentry(1), ":") + 1)
 					Select Case LCase(logentry(0))
 						Case "tcp"
-							bar = translatePort(foo & ".0")
+							service = translatePort(port & ".0")
 						Case "udp"
-							bar = translatePort(foo & ".1")
+							service = translatePort(port & ".1")
 						Case Else
-							bar = foo
+							service = port
 					End Select
 					If Trim(UCase(logentry(3))) = "LISTENING" Then
-						porter = porter & "<li>The server was waiting for connections on " & logentry(1) & " for " & bar & "."
+						porter = porter & "<li>The server was waiting for connections on " & logentry(1) & " for " & service & "."
 					End If
 					If Trim(UCase(logentry(3))) = "ESTABLISHED" Then
-						porter = porter & "<li>The server had established a connection on " & logentry(1) & " for " & bar & " with " & logentry(2) & "."
+						porter = porter & "<li>The server had established a connection on " & logentry(1) & " for " & service & " with " & logentry(2) & "."
 					End If
 				End If
 			End If
@@ -162,18 +162,17 @@ Partial Public Class frmMain
 
 	Function ipconfig(ByVal contents, ByVal liner) As Object
 		Dim startpointer As Integer
-		Dim foo As String
+		Dim value As String
 		If InStr(1, LCase(contents), liner) > 0 Then
-			Dim contentF As String = contents
-			foo = Mid(contentF, InStr(1, LCase(contents), liner))
+			value = Mid(contents, InStr(1, LCase(contents), liner))
 			startpointer = InStr(1, LCase(contents), liner)
-			foo = Mid(foo, 1, InStr(foo & Chr(13) & Chr(10), Chr(13) & Chr(10)))
-			foo = Mid(foo, InStr(foo, ":") + 1)
+			value = Mid(value, 1, InStr(value & Chr(13) & Chr(10), Chr(13) & Chr(10)))
+			value = Mid(value, InStr(value, ":") + 1)
 			'this takes care of ipconfig /all... gawd...
 			If InStr(startpointer + 1, LCase(contents), liner) > 0 Then
-				foo = foo & recursiveIPconfig(contents, liner, startpointer + 1)
+				value = value & recursiveIPconfig(contents, liner, startpointer + 1)
 			End If
-			Return foo & "<BR>"
+			Return value & "<BR>"
 		Else
 			Return "__NONE__"
 		End If
@@ -182,18 +181,17 @@ Partial Public Class frmMain
 	''' laststart is a 1-based position. Each later value is trimmed and prefixed with "&lt;BR&gt;".
 	''' </summary>
 	Function recursiveIPconfig(ByVal contents, ByVal liner, ByVal laststart) As Object
-		Dim foo As String
+		Dim value As String
 		If InStr(1, LCase(contents), liner) > 0 Then
-			Dim contentF As String = contents
-			foo = Mid(contentF, InStr(laststart, LCase(contents), liner))
+			value = Mid(contents, InStr(laststart, LCase(contents), liner))
 			laststart = InStr(laststart, LCase(contents), liner)
-			foo = Mid(foo, 1, InStr(foo & Chr(13) & Chr(10), Chr(13) & Chr(10)))
-			foo = Mid(foo, InStr(foo, ":") + 1)
+			value = Mid(value, 1, InStr(value & Chr(13) & Chr(10), Chr(13) & Chr(10)))
+			value = Mid(value, InStr(value, ":") + 1)
 			'this takes care of ipconfig /all... gawd...
 			If InStr(laststart + 1, LCase(contents), liner) > 0 Then
-				foo = foo & recursiveIPconfig(contents, liner, laststart + 1)
+				value = value & recursiveIPconfig(contents, liner, laststart + 1)
 			End If
-			Return "<BR>" & Trim(foo)
+			Return "<BR>" & Trim(value)
 		Else
 			Return ""
 		End If

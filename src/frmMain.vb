@@ -90,8 +90,8 @@ Partial Public Class frmMain
     Public updates As String
     Public code As String
     Public license As String
-    Private upar As Object()
-    Private upar2 As Object()
+    Private updateLines As Object()
+    Private updateFields As Object()
     Public funcPass As String
     Public domain As String
     Private working As Boolean
