@@ -106,8 +106,8 @@ Partial Public Class frmMain
     Private Sub WebBrowser2_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs) Handles WebBrowser2.ProgressChanged
         ' Progress is scaled down by 11. For example, 109 gives (109+1)/11 = 10, and -1 gives 0.
         ' The result must fit each bar's Maximum or the assignment throws.
-        ToolStripProgressBar1.Value = (CDbl(e.CurrentProgress.ToString) + 1) / 11
-        SplashScreen1.StartBar.Value = (CDbl(e.CurrentProgress.ToString) + 1) / 11
+        ToolStripProgressBar1.Value = (e.CurrentProgress + 1) / 11
+        SplashScreen1.StartBar.Value = (e.CurrentProgress + 1) / 11
         ' StartBar's Maximum is copied after its Value is set, so that Value must already fit its
         ' old maximum.
         SplashScreen1.StartBar.Maximum = ToolStripProgressBar1.Maximum

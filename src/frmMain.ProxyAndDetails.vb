@@ -18,7 +18,6 @@ Partial Public Class frmMain
     ''' Gets the proxy server name from the computer, if necessary
     ''' </summary>
     Public Function GetProxyServerName() As String
-        Dim instance As New System.Net.WebProxy
         Try
             ' If no proxy is configured, Address is Nothing and reading Host throws. The Catch
             ' turns that failure, or any other, into an empty string, so callers must treat "" as
@@ -34,7 +33,6 @@ Partial Public Class frmMain
     ''' Gets the proxy server port from the computer, if necessary
     ''' </summary>
     Public Function GetProxyServerPort() As String
-        Dim instance As New System.Net.WebProxy
         Try
             ' Port is an Integer that is converted to String on return, so 8080 comes back as
             ' "8080". Failure gives "" rather than a number, so callers must check for "" before
